@@ -1,0 +1,63 @@
+Public Class DataCoreTests
+
+    <Fact>
+    Public Sub LoadPatfile_FillsParametersAndDataSheet()
+        StartProgram()
+        Dim f As String = WritePat(Path.Combine(TempDir(), "demo.pat"), "a;b;c;name", {"1;2,5;3;x", "4;5,5;6;y", "7;8,5;9;x"})
+        model1.PatFile = f
+        model1.LoadPatfile()
+        model1.DatenBlatt()
+        With model1.Netz1
+            Assert.Equal(4, .NNParamsges)
+            Assert.Equal(3, .NNDatages)
+            Assert.Equal({"E", "E", "A", "K"}, .iotyp.Skip(1))
+            Assert.Equal(2, .NNClnum(4))
+            Assert.Equal(2.5, .NNMin(2))
+            Assert.Equal(8.5, .NNMax(2))
+            Assert.Equal(5.5, .NNMittel(2), 6)
+            Assert.Equal(2, .InputCount)
+            Assert.Equal(3, .OutputParentIndex(1))
+        End With
+        Assert.Equal("demo", model1.applicationname)
+        Assert.Equal(3, DBForm.DataGridView1.Rows.Count)
+        Assert.Equal("b", DBForm.DataGridView1.Columns(2).HeaderText)
+        Assert.Equal("3 / 4", mdi.ToolStripStatusLabel1.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ChangeCsvPat_ConvertsCommaSeparatedFile_AndRefusesEmptySeparator()
+        StartProgram()
+        Dim dir As String = TempDir()
+        Dim csv As String = Path.Combine(dir, "data.csv")
+        File.WriteAllLines(csv, {"a,b", "1,2", "3,4"})
+        Dim args() As Object = {csv}
+        Dim result As Object = Nothing
+        AnswerDialogs(Sub() result = CallPrivate(mdi, "ChangeCsvPat", args), ",")
+        Assert.True(CBool(result))
+        Assert.Equal(Path.Combine(dir, "data.pat"), CStr(args(0)).Replace("\", "/"))
+        Assert.Equal({"a;b", "1;2", "3;4"}, File.ReadAllLines(CStr(args(0))))
+
+        Dim args2() As Object = {csv}
+        Dim seen = AnswerDialogs(Sub() result = CallPrivate(mdi, "ChangeCsvPat", args2), "")
+        Assert.False(CBool(result))
+        Assert.Contains(All_Labels(244, Language), seen)
+        Assert.Equal(csv, CStr(args2(0)))
+    End Sub
+
+    <Fact>
+    Public Sub CopyPatFileData_ShiftsDelayedParameter_AndDataCourseShowsIt()
+        StartProgram()
+        Dim f As String = WritePat(Path.Combine(TempDir(), "d.pat"), "x;y", {"1;10", "2;20", "3;30", "4;40"})
+        model1.PatFile = f
+        model1.LoadPatfile()
+        Dim p As Integer = model1.Netz1.AddParameter("x(-2)", 1, -2, "E")
+        Dim AData(,) As String = Nothing
+        model1.Netz1.CopyPatFileData(AData)
+        Assert.Equal({"1", "1", "1", "2"}, Enumerable.Range(1, 4).Select(Function(i) AData(i, p)))
+        Assert.Equal("30", AData(3, 2))
+        model1.DatenVerlauf(0)
+        Assert.NotNull(OpenForm(Of DatenVerlaufForm)())
+        Assert.Equal(1, DVFormCounter)
+    End Sub
+
+End Class
