@@ -47,7 +47,8 @@ Public Module TestHelpers
 
     ''' <summary>
     ''' Runs action while a timer answers every modal dialog it opens: a message box is closed and its
-    ''' text recorded, an input dialog gets the next answer and is accepted. Returns the texts seen.
+    ''' text recorded, an input dialog gets the next answer and is accepted (an answer "a|b" fills
+    ''' the dialog's text boxes in tab order). Returns the texts seen.
     ''' </summary>
     Public Function AnswerDialogs(ByVal action As Action, ParamArray answers() As String) As List(Of String)
         Dim seen As New List(Of String)
@@ -57,9 +58,12 @@ Public Module TestHelpers
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
                                        If Not f.Modal OrElse f.Tag Is "answered" Then Continue For
                                        f.Tag = "answered"
-                                       Dim boxes = AllControls(f).OfType(Of TextBox).Where(Function(t) Not t.ReadOnly).ToList
+                                       Dim boxes = AllControls(f).OfType(Of TextBox).Where(Function(t) Not t.ReadOnly).OrderBy(Function(t) t.TabIndex).ToList
                                        If boxes.Count > 0 AndAlso queue.Count > 0 Then
-                                           boxes(0).Text = queue.Dequeue
+                                           Dim parts() As String = queue.Dequeue.Split("|"c)
+                                           For i As Integer = 0 To Math.Min(parts.Length, boxes.Count) - 1
+                                               boxes(i).Text = parts(i)
+                                           Next
                                            seen.Add(f.Text)
                                            f.DialogResult = DialogResult.OK
                                        Else
