@@ -158,6 +158,7 @@ Public Class DatenVerlaufForm
     ''' </summary>
     Private Sub DatenVerlaufForm_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         DVFormCounter -= 1
+        RemoveHandler Disposed, AddressOf DatenVerlaufForm_Disposed ' Mono raises Disposed twice for a closed MDI child
     End Sub
 
     Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint

@@ -556,6 +556,7 @@ ex99:
 
     Private Sub DynaSimForm_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         DSFormCounter -= 1
+        RemoveHandler Disposed, AddressOf DynaSimForm_Disposed ' Mono raises Disposed twice for a closed MDI child
     End Sub
 
     Public Sub SetPlotData()

@@ -55,9 +55,13 @@ Public Class DataCoreTests
         model1.Netz1.CopyPatFileData(AData)
         Assert.Equal({"1", "1", "1", "2"}, Enumerable.Range(1, 4).Select(Function(i) AData(i, p)))
         Assert.Equal("30", AData(3, 2))
+        Dim before As Integer = DVFormCounter
         model1.DatenVerlauf(0)
-        Assert.NotNull(OpenForm(Of DatenVerlaufForm)())
-        Assert.Equal(1, DVFormCounter)
+        Dim dv As DatenVerlaufForm = OpenForm(Of DatenVerlaufForm)()
+        Assert.Equal(before + 1, DVFormCounter)
+        dv.Close()
+        Application.DoEvents()
+        Assert.Equal(before, DVFormCounter)
     End Sub
 
 End Class
