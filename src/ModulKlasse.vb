@@ -22,6 +22,7 @@ Partial Public Class ModulKlasse
             Exit Sub
         End Try
         Netz1.InitParameters()
+        DscFile = ""
         SetFileNames(PatFile)
         Einblenden()
     End Sub
