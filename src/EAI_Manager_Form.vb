@@ -88,6 +88,7 @@ Public Class EAI_Manager_Form
 
     Private Sub EAI_Manager_Form_Disposed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Disposed
         EAIManagerFormCounter -= 1
+        RemoveHandler Disposed, AddressOf EAI_Manager_Form_Disposed   ' Mono raises Disposed twice for an MDI child
     End Sub
 
 End Class

@@ -36,6 +36,8 @@ Public Class HelpTests
         f = open()
         Assert.Equal("NNOther", f.ListView1.Items.Cast(Of ListViewItem).Single.Text)
         f.Close()
+        Application.DoEvents()
+        Assert.Equal(0, EAIManagerFormCounter)
         File.Delete(EAI_Manager_Form.FunctionsFile())
     End Sub
 
