@@ -37,6 +37,7 @@ Public Class DataFilterForm
 
     Private Sub DataFilterForm_Disposed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Disposed
         DataFilterFormCounter -= 1
+        RemoveHandler Disposed, AddressOf DataFilterForm_Disposed   ' Mono raises Disposed twice for an MDI child
     End Sub
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
