@@ -17,10 +17,6 @@ Public Class EvaluationTests
         Return f
     End Function
 
-    Private Function Table(ByVal f As TabellenForm) As DataTable
-        Return CType(f.DataGridView1.DataSource, DataTable)
-    End Function
-
     <Fact>
     Public Sub JobsWithoutNet_ShowMessage173()
         StartProgram()

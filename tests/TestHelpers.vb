@@ -98,6 +98,11 @@ Public Module TestHelpers
         Return Application.OpenForms.OfType(Of T).LastOrDefault
     End Function
 
+    ''' <summary>The table that a result window shows.</summary>
+    Public Function Table(ByVal f As TabellenForm) As DataTable
+        Return CType(f.DataGridView1.DataSource, DataTable)
+    End Function
+
     ''' <summary>Calls a private member of the main window, as its menu handlers do.</summary>
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal args() As Object) As Object
         Dim m = target.GetType.GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)

@@ -11,10 +11,6 @@ Public Class ToolsTests
         Return model1.PatFile
     End Function
 
-    Private Function Table(ByVal f As TabellenForm) As DataTable
-        Return CType(f.DataGridView1.DataSource, DataTable)
-    End Function
-
     <Fact>
     Public Sub Mischpult_OutputRisesWithX1_AndFallsWithX2()
         TrainedNet()
