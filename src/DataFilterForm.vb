@@ -68,7 +68,7 @@ Public Class DataFilterForm
         End If
         Dim lo As Double = CDbl(TextBox2.Text), hi As Double = CDbl(TextBox3.Text)
         Dim col As Integer = ComboBox1.SelectedIndex + 1
-        Dim lines As List(Of String) = ModulKlasse.PatLines(Data.PatFile)
+        Dim lines As List(Of String) = NNToolNet.PatLines(Data.PatFile)
         Dim kept As New List(Of String) From {lines(0)}
         For i As Integer = 1 To Data.NNDatages
             Dim t As String = Data.RawData(i, col)

@@ -15,9 +15,9 @@ Partial Public Class ModulKlasse
     ''' with another header is refused with a message and nothing is written.
     ''' </summary>
     Public Function PatFilesVerketten(ByVal files() As String, ByVal target As String) As Boolean
-        Dim lines As List(Of String) = PatLines(files(0))
+        Dim lines As List(Of String) = NNToolNet.PatLines(files(0))
         For Each f As String In files.Skip(1)
-            Dim more As List(Of String) = PatLines(f)
+            Dim more As List(Of String) = NNToolNet.PatLines(f)
             If more(0).Trim <> lines(0).Trim Then
                 MsgBox(All_Labels(5502, Language) & f)
                 Return False
@@ -38,20 +38,11 @@ Partial Public Class ModulKlasse
         Dim answer As String = InputBox(All_Labels(5504, Language), All_Labels(221, Language), "2")
         If Not IsNumeric(answer) OrElse CInt(answer) < 1 Then Exit Sub
         Dim n As Integer = CInt(answer)
-        Dim lines As List(Of String) = PatLines(PatFile)
+        Dim lines As List(Of String) = NNToolNet.PatLines(PatFile)
         Dim target As String = path & "\" & applicationname & "_R.pat"
         System.IO.File.WriteAllLines(target, lines.Where(Function(l, i) i = 0 OrElse (i - 1) Mod n = 0), System.Text.Encoding.Default)
         LoadAndShow(target)
     End Sub
-
-    ''' <summary>The lines of a .pat file (header first) without trailing empty lines, as LoadData reads them.</summary>
-    Friend Shared Function PatLines(ByVal file As String) As List(Of String)
-        Dim lines As New List(Of String)(System.IO.File.ReadAllLines(file, System.Text.Encoding.Default))
-        Do While lines.Count > 1 AndAlso lines(lines.Count - 1).Trim = ""
-            lines.RemoveAt(lines.Count - 1)
-        Loop
-        Return lines
-    End Function
 
     ''' <summary>Loads the .pat file as File > Open does and shows the data sheet.</summary>
     Public Sub LoadAndShow(ByVal file As String)

@@ -86,14 +86,20 @@ Public Class NNToolNet
 #End Region
 
 #Region "Data and parameters"
-    ''' <summary>Reads a .pat file: the header's column names and the data rows.</summary>
-    Public Sub LoadData(ByVal file As String)
-        Dim ci As System.Globalization.CultureInfo = Inv
-        If DetermineDecSep(file) = "," Then ci = System.Globalization.CultureInfo.GetCultureInfo("de-DE")
+    ''' <summary>The lines of a .pat file (header first) without trailing empty lines.</summary>
+    Public Shared Function PatLines(ByVal file As String) As List(Of String)
         Dim lines As New List(Of String)(System.IO.File.ReadAllLines(file, System.Text.Encoding.Default))
         Do While lines.Count > 1 AndAlso lines(lines.Count - 1).Trim = ""
             lines.RemoveAt(lines.Count - 1)
         Loop
+        Return lines
+    End Function
+
+    ''' <summary>Reads a .pat file: the header's column names and the data rows.</summary>
+    Public Sub LoadData(ByVal file As String)
+        Dim ci As System.Globalization.CultureInfo = Inv
+        If DetermineDecSep(file) = "," Then ci = System.Globalization.CultureInfo.GetCultureInfo("de-DE")
+        Dim lines As List(Of String) = PatLines(file)
         Dim header() As String = lines(0).Split(";"c)
         spaltenzahl = header.Length
         NNDatages = lines.Count - 1
