@@ -826,7 +826,7 @@ L0:
         ' Inverse of the mapping in Paint. Example: 5000 samples and Value 200 give a first sample
         ' of 1001.
         X0Zoom = CDbl(HScrollBar1.Value * iPointsCount) / 1000 + 1
-        X1Zoom = CDbl(HScrollBar1.LargeChange * iPointsCount) / 1000 + von - 1
+        X1Zoom = CDbl(HScrollBar1.LargeChange * iPointsCount) / 1000 + X0Zoom - 1
         HScrollBarMoveOption = True
         ContextMenuStrip1.Close()
         InfoOption = False

@@ -523,7 +523,7 @@ ex99:
                 ComboBox1.Items.Add(Netz.ParameterNames(i))
             End If
         Next i
-        ' Needs at least one independent input; on an empty list this assignment throws.
+        ' Needs at least one independent input; model1.DynaSim opens no window for a net without one.
         ComboBox1.SelectedIndex = 0
 
         ReDim YAxisStatus(Netz.NNParamsges)
@@ -889,9 +889,9 @@ ex99:
 
     Private Sub HScrollBar1_Scroll(sender As System.Object, e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBar1.Scroll
         ' Reverse of the mapping in the paint handler. Value 250 with 2000 rows gives row 501, and
-        ' the end adds the window width LargeChange * rows / 1000 to von.
+        ' the end adds the window width LargeChange * rows / 1000 to the new start.
         X0Zoom = (HScrollBar1.Value * iPointsCount) / 1000 + 1 ' von
-        X1Zoom = (HScrollBar1.LargeChange * iPointsCount) / 1000 + von - 1 ' bis
+        X1Zoom = (HScrollBar1.LargeChange * iPointsCount) / 1000 + X0Zoom - 1 ' bis
 
         HScrollBarMoveOption = True
         ContextMenuStrip1.Close()

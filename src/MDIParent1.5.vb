@@ -1,6 +1,7 @@
 Partial Public Class MDIParent1
 
     Private Sub MDIParent1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        model1.AbBlenden()
         ShowRecentFiles()
     End Sub
 

@@ -23,6 +23,9 @@ Partial Public Class ModulKlasse
         Netz1.RawData = v.RawData : Netz1.NNDatages = v.NNDatages
         Try
             Netz1.CopyPatFileData(AData)
+        Catch ex As Exception
+            MsgBox(All_Labels(245, Language) & vbCrLf & ex.Message)
+            Exit Sub
         Finally
             Netz1.RawData = raw : Netz1.NNDatages = n
         End Try

@@ -118,6 +118,7 @@ Partial Public Class ModulKlasse
             Netz1.LoadDsc(DscFile)
         Catch ex As Exception
             MsgBox(All_Labels(245, Language) & vbCrLf & ex.Message)
+            ShowStatus()
             Exit Sub
         End Try
         SetFileNames(Netz1.PatFile)

@@ -19,6 +19,7 @@ Partial Public Class ModulKlasse
             Netz1.LoadData(PatFile)
         Catch ex As Exception
             MsgBox(All_Labels(245, Language) & vbCrLf & ex.Message)
+            ShowStatus()
             Exit Sub
         End Try
         Netz1.InitParameters()
@@ -94,6 +95,10 @@ Partial Public Class ModulKlasse
             For Each f As Form In Application.OpenForms
                 If TypeOf f Is DynaSimForm Then f.BringToFront() : f.Activate()
             Next
+            Exit Sub
+        End If
+        If Not Enumerable.Range(1, Netz1.NNParamsges).Any(Function(i) Netz1.NNClnum(i) = 0 AndAlso Netz1.NNMin(i) < Netz1.NNMax(i) AndAlso Netz1.delayptr(i) = 0 AndAlso Netz1(i) = "E") Then
+            MsgBox(All_Labels(5012, Language))
             Exit Sub
         End If
         Dim ds As New DynaSimForm(file)

@@ -25,6 +25,39 @@ Public Class DataCoreTests
     End Sub
 
     <Fact>
+    Public Sub Start_DisablesTheMenusThatNeedData()
+        StartProgram()
+        Dim main As MDIParent1 = mdi
+        mdi = New MDIParent1
+        Try
+            mdi.Show()
+            Assert.False(mdi.EditMenu.Enabled)
+            Assert.False(mdi.DynaSimToolStripButton.Enabled)
+        Finally
+            mdi.Dispose()
+            mdi = main
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FailedLoads_StatusShowsNoFileAndNoNet()
+        StartProgram()
+        Dim dir As String = TempDir()
+        Dim pat As String = LinearPat(Path.Combine(dir, "lin.pat"), 20)
+        Dim notAFile As String = Path.Combine(dir, "empty.pat")
+        File.WriteAllText(notAFile, "")
+        For Each failed As Action In {Sub() model1.LoadPatfile(), Sub() model1.NetzLaden()}
+            model1.PatFile = pat
+            model1.LoadPatfile()
+            model1.StartLernen()
+            model1.PatFile = notAFile : model1.DscFile = notAFile
+            Assert.StartsWith(All_Labels(245, Language), AnswerDialogs(failed).Single)
+            Assert.Equal({"", "0 / 0", All_Labels(5000, Language)}, {mdi.ToolStripStatusLabel.Text, mdi.ToolStripStatusLabel1.Text, mdi.ToolStripStatusLabel2.Text})
+            Assert.False(mdi.EditMenu.Enabled)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub ChangeCsvPat_ConvertsCommaSeparatedFile_AndRefusesEmptySeparator()
         StartProgram()
         Dim dir As String = TempDir()
@@ -62,6 +95,27 @@ Public Class DataCoreTests
         dv.Close()
         Application.DoEvents()
         Assert.Equal(before, DVFormCounter)
+    End Sub
+
+    <Fact>
+    Public Sub ScrollBarPaging_KeepsTheWidth_InDataCourseAndDynaSim()
+        StartProgram()
+        model1.PatFile = LinearPat(Path.Combine(TempDir(), "lin.pat"), 60)
+        model1.LoadPatfile()
+        model1.StartLernen()
+        model1.DatenVerlauf(0)
+        AnswerDialogs(Sub() model1.DynaSim(model1.PatFile))
+        For Each f As Form In {OpenForm(Of DatenVerlaufForm)(), OpenForm(Of DynaSimForm)()}
+            Dim c = Function(name As String) AllControls(f).First(Function(x) x.Name = name)
+            Dim shown = Function() CInt(c("TextBox2").Text) - CInt(c("TextBox1").Text)
+            c("TextBox1").Text = "10" : c("TextBox2").Text = "20"
+            c("PictureBox1").Refresh()
+            For Each click As String In {"LargeIncrement", "SmallIncrement", "SmallIncrement", "LargeDecrement"}
+                Dim width As Integer = shown()
+                GetType(ScrollBar).GetMethod(click, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c("HScrollBar1"), Nothing)
+                Assert.InRange(shown(), width, width + 1)
+            Next
+        Next
     End Sub
 
 End Class

@@ -48,6 +48,20 @@ Public Class EvaluationTests
     End Sub
 
     <Fact>
+    Public Sub ProgValidationset_FileWithoutAColumnOfTheNet_Refused()
+        StartProgram()
+        Dim dir As String = TempDir()
+        Dim lines() As String = File.ReadAllLines(LinearPat(Path.Combine(dir, "lin.pat"), 60))
+        model1.PatFile = WritePat(Path.Combine(dir, "batch.pat"), lines(0) & ";batch", lines.Skip(1).Select(Function(l) l & ";b1"))
+        model1.LoadPatfile()
+        model1.StartLernen()
+        Dim seen = AnswerDialogs(Sub() model1.ProgValidationset(Path.Combine(dir, "lin.pat")))
+        Assert.StartsWith(All_Labels(245, Language), seen.Single)
+        Assert.Empty(mdi.MdiChildren)
+        Assert.Equal({"60", "b1"}, {CStr(model1.Netz1.NNDatages), model1.Netz1.RawData(60, 5)})
+    End Sub
+
+    <Fact>
     Public Sub Ausreisser_ListsTheRowMadeWrong()
         TrainLinear(True)
         model1.Ausreisser()

@@ -109,4 +109,20 @@ Public Class TrainingTests
         Assert.True(after.Average > before.Average + 5)
     End Sub
 
+    <Fact>
+    Public Sub DynaSim_NetWithEveryInputDelayed_Refused()
+        StartProgram()
+        Dim rows = Enumerable.Range(1, 40).Select(Function(i) CStr(i Mod 7) & ";" & CStr(2 * ((i + 4) Mod 7)))
+        model1.PatFile = WritePat(Path.Combine(TempDir(), "uv.pat"), "u;v", rows)
+        model1.LoadPatfile()
+        model1.TotZeitenSetzen()
+        Dim f As TotzeitenForm = OpenForm(Of TotzeitenForm)()
+        f.Table1.Rows(0)(1) = "3"
+        f.Button1.PerformClick()
+        model1.StartLernen()
+        Dim n As Integer = DSFormCounter
+        Assert.Equal({All_Labels(5012, Language)}, AnswerDialogs(Sub() model1.DynaSim(model1.PatFile)))
+        Assert.Equal(n, DSFormCounter)
+    End Sub
+
 End Class
