@@ -517,7 +517,7 @@ ex99:
         ReDim IndependentInput(Netz.NNParamsges)
         For i = 1 To Netz.NNParamsges
             ' Only undelayed inputs of type "E" with NNMin below NNMax can be varied.
-            If Netz.NNClnum(i) = 0 And Netz.NNMin(i) < Netz.NNMax(i) AndAlso (Netz.delayptr(i) = 0 And Netz(i) = "E") Then
+            If Netz.IsIndependentInput(i) Then
                 IndependentInputCount += 1
                 IndependentInput(IndependentInputCount) = i
                 ComboBox1.Items.Add(Netz.ParameterNames(i))

@@ -97,7 +97,7 @@ Partial Public Class ModulKlasse
             Next
             Exit Sub
         End If
-        If Not Enumerable.Range(1, Netz1.NNParamsges).Any(Function(i) Netz1.NNClnum(i) = 0 AndAlso Netz1.NNMin(i) < Netz1.NNMax(i) AndAlso Netz1.delayptr(i) = 0 AndAlso Netz1(i) = "E") Then
+        If Not Enumerable.Range(1, Netz1.NNParamsges).Any(AddressOf Netz1.IsIndependentInput) Then
             MsgBox(All_Labels(5012, Language))
             Exit Sub
         End If

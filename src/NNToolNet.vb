@@ -208,6 +208,11 @@ Public Class NNToolNet
         Next
     End Sub
 
+    ''' <summary>True for an input DynaSim can vary: type "E", no identifier, no dead time, NNMin below NNMax.</summary>
+    Public Function IsIndependentInput(ByVal i As Integer) As Boolean
+        Return NNClnum(i) = 0 AndAlso NNMin(i) < NNMax(i) AndAlso delayptr(i) = 0 AndAlso iotyp(i) = "E"
+    End Function
+
     ''' <summary>The first data row at which every parameter reads its own shifted row.</summary>
     Public Function FirstValidRow() As Integer
         Dim first As Integer = 1
