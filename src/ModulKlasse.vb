@@ -49,7 +49,9 @@ Partial Public Class ModulKlasse
     Private Sub SetMenus(ByVal enabled As Boolean)
         If mdi Is Nothing Then Exit Sub
         With mdi
-            For Each item As ToolStripItem In New ToolStripItem() {.EditMenu, .NetztrainingMenu, .ToolsMenu,
+            For Each item As ToolStripItem In New ToolStripItem() {.EditMenu, .NetztrainingMenu,
+                .MischpultToolStripMenuItem, .OptimierungToolStripMenuItem, .VersuchsplanungToolStripMenuItem,
+                .DynaSimToolStripMenuItem, .BatchdateiErzeugenToolStripMenuItem,
                 .KennungenToolStripButton, .AnalyseToolStripButton, .ParameterSetzenToolStripButton,
                 .LernParameterToolStripButton, .StartLernenToolStripButton, .TestSetToolStripButton,
                 .EinflussAnalyseToolStripButton, .AutoDokuToolStripButton, .AusreisserToolStripButton1,

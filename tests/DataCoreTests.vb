@@ -33,6 +33,9 @@ Public Class DataCoreTests
             mdi.Show()
             Assert.False(mdi.EditMenu.Enabled)
             Assert.False(mdi.DynaSimToolStripButton.Enabled)
+            Assert.True(mdi.ToolsMenu.Enabled)
+            Assert.True(mdi.OptionsToolStripMenuItem.Enabled)
+            Assert.False(mdi.DynaSimToolStripMenuItem.Enabled)
         Finally
             mdi.Dispose()
             mdi = main
