@@ -113,6 +113,7 @@ Public Class DatenVerlaufForm
         DVFormCounter += 1
         SetLabels()
         model1.Netz1.CopyPatFileData(AData)
+        model1.Netz1.CopyPatFileData(ADataSimu) ' working copy for the simulation; AData keeps the measured values
         Dim i As Integer
         Dim ctext As String
         With model1.Netz1
@@ -401,6 +402,7 @@ Public Class DatenVerlaufForm
             ' Marks curves drawn against the right axis.
             If ScaleType = 2 And YAxisStatus(PlotPtr(L)) = 1 Then stext = stext & "  RA"
             Gr.DrawString(stext, fnt, TextBrush, Dx + 20, Dy - 10)
+            TextBrush.Dispose()
         Next
         If InfoOption = True Then
             'Information
@@ -455,6 +457,7 @@ Public Class DatenVerlaufForm
 ' here in both cases.
 L0:
         'Ende
+        blackPen.Dispose() : BluePen.Dispose() : GreenPen.Dispose()
         MouseButton = 0
         HScrollBarMoveOption = False
         countest += 1
@@ -498,6 +501,8 @@ L0:
         Dim help As Double
         Dim delta As Single
 
+        ' Equal values have no span to take a step from (Log10 of 0), so the top is raised by the value itself or by 1.
+        If xo = xu Then xo = xu + Math.Max(Math.Abs(xu), 1)
         delta = xo - xu
         expo = Math.Floor(Math.Log10(delta))
         help = 10 ^ expo
@@ -571,7 +576,7 @@ L0:
                     PlotPtr(ptr) = I
                     If ScaleType = 0 Or ScaleType = 2 Then
                         For J = 1 To DataCount
-                            sx = AData(J, I)
+                            sx = ADataSimu(J, I)
                             If IsNumeric(sx) Then
                                 YP(ptr, J) = CType(sx, Single)
                             Else
@@ -581,7 +586,7 @@ L0:
                     End If
                     If ScaleType = 1 Then
                         For J = 1 To DataCount
-                            sx = AData(J, I)
+                            sx = ADataSimu(J, I)
                             If IsNumeric(sx) Then
                                 ' Percent of the parameter's NNMin..NNMax span. Example: min 10,
                                 ' max 30 and value 25 give 75.
@@ -626,6 +631,7 @@ L0:
                         AData(I, J) = strlist(J - 1)
                     Next J
                 Next I
+                Textstream.Close()
             End With
         Catch
             MsgBox(All_Labels(2978, Language))
@@ -654,19 +660,19 @@ L0:
                 If nptr > 0 Then MsgBox(All_Labels(2979, Language) & CStr(nptr) & All_Labels(2980, Language))
                 ' Array.Copy treats both two-dimensional arrays as one flat row-major sequence of
                 ' (DataCount + 1) * (NNParamsges + 1) cells. The rows only line up cell for cell
-                ' when AData also has NNParamsges + 1 columns. Any exception here is swallowed by
-                ' the empty Catch.
+                ' when AData also has NNParamsges + 1 columns. Any exception here shows message 2978.
                 dimension = (DataCount + 1) * (.NNParamsges + 1)
                 ReDim ADataSimu(0 To DataCount, 0 To .NNParamsges)
                 Array.Copy(AData, ADataSimu, dimension)
 
             End With
         Catch
+            MsgBox(All_Labels(2978, Language))
         End Try
     End Sub
     ''' <summary>
     ''' Shifts each parameter column by its delayptr. Example: delayptr 2 makes row 5 take file row
-    ''' 7. Rows that would come before row 1 reuse row 1. spaltenptr lets several parameters read
+    ''' 7. Rows that would come before row 1 reuse row 1, rows past the last reuse the last. spaltenptr lets several parameters read
     ''' the same file column with different shifts.
     ''' </summary>
     Public Sub SetDelays()
@@ -678,10 +684,10 @@ L0:
         With model1.Netz1
             nsumdelay = 0 : sumdeltime = 0.0
             For J = 1 To .NNParamsges
-                nsumdelay += .delayptr(J)
+                nsumdelay += Math.Abs(.delayptr(J))
             Next J
-            ' sumdeltime is always 0 here, so only the summed delays decide. On an early return
-            ' AData keeps its file-column layout.
+            ' sumdeltime is always 0 here, so only the delays decide: without any, AData keeps
+            ' its file-column layout.
             If nsumdelay = 0 And sumdeltime = 0 Then Return 'keine Verzögerungszeit-> fertig
             'umspeichern um Verzögerungszeit zu berücksichtigen
             ReDim ADelay(0 To DataCount, 0 To .spaltenzahl)
@@ -696,6 +702,7 @@ L0:
             For I = 1 To DataCount
                 For J = 1 To .NNParamsges
                     IndexTime = I + .delayptr(J) 'data set for Parameter J is retarded or advanced by delayptr(J) 
+                    If IndexTime > DataCount Then IndexTime = DataCount
                     If IndexTime < 1 Then 'für die ersten Werte vorhalten die ersten Daten nehmen
                         help = ADelay(1, .spaltenptr(J))
                     Else
@@ -1297,6 +1304,7 @@ L0:
                     DT = .delayptr(index)
                     index1 = Anfang - DT
                     index2 = Ende - DT
+                    If index1 < 1 Then index1 = 1 'wegen Verzögerungszeit
                     If index2 > DataCount Then index2 = DataCount 'wegen Verzögerungszeit
                     For I = index1 To index2
                         ADataSimu(I, index) = ADataSimu(I + DT, IndexValue)
@@ -1333,7 +1341,7 @@ L0:
     End Sub
 
     Private Sub WertToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles WertToolStripMenuItem.Click
-        TextBox5.Text = CStr(DataSetNextValue)
+        TextBox5.Text = Sformat(YP(DataSetNextCurve, DataSetNextIndex), 3)
 
     End Sub
 
@@ -1415,6 +1423,10 @@ L0:
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         'Axis Scale 
+        If Not (IsNumeric(TextBox6.Text) And IsNumeric(TextBox7.Text) And IsNumeric(TextBox9.Text) And IsNumeric(TextBox10.Text) And IsNumeric(TextBox8.Text) And IsNumeric(TextBox11.Text)) Then
+            MsgBox(All_Labels(2690, Language))
+            Return
+        End If
         YLAU = CType(TextBox6.Text, Single)
         YLAO = CType(TextBox7.Text, Single)
         YRAU = CType(TextBox9.Text, Single)
@@ -1516,7 +1528,7 @@ L0:
     ''' <summary>
     ''' File layout: header line, ScaleType, then AusgabeStatus and YAxisStatus per parameter, then
     ''' YLAU, YLAO, YRAU, YRAO, YAxisTicks, XAxisType and AbTastIntervall. Loading reads the same
-    ''' order, so the parameter count must match. Errors are swallowed.
+    ''' order, so the parameter count must match. Errors are shown.
     ''' </summary>
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         'speichern (lplt)
@@ -1552,7 +1564,8 @@ L0:
             Textstream.WriteLine(AbTastIntervall)
             Textstream.Close()
 
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -1579,6 +1592,7 @@ L0:
             Textstream = New StreamReader(storename)
             cstring = Textstream.ReadLine
             If cstring <> "NNTool_2010_lplt" Then
+                Textstream.Close()
                 MsgBox(All_Labels(2983, Language))
                 Return
             End If
@@ -1622,6 +1636,7 @@ L0:
             End With
             SetPlotData()
         Catch
+            If Textstream IsNot Nothing Then Textstream.Close()
             MsgBox(All_Labels(2983, Language))
         End Try
     End Sub

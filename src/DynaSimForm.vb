@@ -344,6 +344,7 @@ Public Class DynaSimForm
             If ScaleType = 2 And YAxisStatus(PlotPtr(j)) = 1 Then Beschriftung += "  RA"
 
             Gr.DrawString(Beschriftung, fnt, sb, xs + 20, ys - 10)
+            sb.Dispose()
         Next j
 
         'oben rechts: info der Datenreihe
@@ -417,6 +418,7 @@ Public Class DynaSimForm
 ' Any error while drawing jumps here and skips the rest of the frame. The mouse and scroll flags
 ' are reset after every paint, whether it failed or not.
 ex99:
+        Stift.Dispose() : AxisStift.Dispose() : GridLinePen.Dispose()
         MouseButton = 0
         HScrollBarMoveOption = False
 
@@ -465,11 +467,11 @@ ex99:
         Dim dx, max As Double
         Dim h As Single
         Dim i As Integer
+        ' When xu equals xo there is no span (Log10(0)), so the top is raised by the value itself or by 1.
+        If xo = xu Then xo = xu + Math.Max(Math.Abs(xu), 1)
         h = xo - xu
         ' Picks a tick step from the decade of the span. With xu 3 and xo 47 the span is 44 and dx
         ' is 10, giving 0 to 50 with 5 ticks. With 12 to 18 dx is 1, giving 12 to 19 with 7 ticks.
-        ' When xu equals xo, Log10(0) is negative infinity and the conversion to Integer raises an
-        ' overflow.
         i = Math.Floor(Math.Log10(h))
         max = 10 ^ i
         dx = max
@@ -695,6 +697,7 @@ ex99:
             Netz = Nothing
 
         Catch
+            datei.Close()
             MsgBox(All_Labels(2978, Language))
         End Try
 
@@ -729,13 +732,14 @@ ex99:
             Netz = Nothing
 
         Catch
+            MsgBox(All_Labels(2978, Language))
         End Try
     End Sub
 
     ''' <summary>
     ''' Rebuilds AData with one column per network parameter. Parameter j at row i takes file column
     ''' spaltenptr(j) at row i + delayptr(j); for example delay -2 reads row 3 when i is 5. Targets
-    ''' before row 1 fall back to row 1.
+    ''' before row 1 fall back to row 1, targets past the last row to the last row.
     ''' </summary>
     Public Sub SetDelays()
         Dim str, r, s As String
@@ -748,10 +752,9 @@ ex99:
         DM = 0
         fDM = 0
         For i = 1 To Netz.NNParamsges
-            DM += Netz.delayptr(i)
+            DM += Math.Abs(Netz.delayptr(i))
         Next
-        ' When the delays add up to zero there is no remapping, and AData keeps the file's column
-        ' layout.
+        ' Without any delay there is no remapping, and AData keeps the file's column layout.
         If DM = 0 And fDM = 0 Then Exit Sub
 
         ReDim ADataTemp(DataCount, Netz.spaltenzahl)
@@ -767,6 +770,7 @@ ex99:
         For i = 1 To DataCount
             For j = 1 To Netz.NNParamsges
                 k = i + Netz.delayptr(j)
+                If k > DataCount Then k = DataCount
                 If k < 1 Then
                     r = ADataTemp(1, Netz.spaltenptr(j))
                 Else
@@ -1400,6 +1404,7 @@ ex99:
                 Dim l3, l4 As Integer
                 l3 = SimVon - n
                 l4 = SimBis - n
+                If l3 < 1 Then l3 = 1
                 If l4 > DataCount Then l4 = DataCount
                 For i = l3 To l4
                     ' Delayed copies of the edited column follow the SetDelays mapping. Input k at
@@ -1515,6 +1520,10 @@ ex99:
     End Sub
 
     Private Sub Button10_Click(sender As Object, e As System.EventArgs) Handles Button10.Click
+        If Not (IsNumeric(TextBox6.Text) And IsNumeric(TextBox7.Text) And IsNumeric(TextBox9.Text) And IsNumeric(TextBox10.Text) And IsNumeric(TextBox8.Text) And IsNumeric(TextBox11.Text)) Then
+            MsgBox(All_Labels(2988, Language))
+            Exit Sub
+        End If
         YLAU = TextBox6.Text : YLAO = TextBox7.Text : YRAU = TextBox9.Text : YRAO = TextBox10.Text
         YAxisTicks = TextBox8.Text
         XAxisType = ComboBox2.SelectedIndex
@@ -1646,7 +1655,8 @@ ex99:
             datei.WriteLine(XAxisType)
             datei.WriteLine(AbTastIntervall)
             datei.Close()
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -1674,6 +1684,7 @@ ex99:
 
             Dim datei As New System.IO.StreamReader(filepath)
             If datei.ReadLine <> "NNTool_2010_dyna" Then
+                datei.Close()
                 MsgBox(All_Labels(2983, Language))
                 Exit Sub
             End If

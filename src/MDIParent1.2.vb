@@ -62,12 +62,14 @@ Partial Public Class MDIParent1
     ''' </summary>
     Private Function ChangeCsvPat(ByRef FileName As String) As Boolean
         ' changes list seperator in csv-file and changes the filename to .pat
+        Dim myinputfile As System.IO.StreamReader = Nothing
+        Dim myoutfile As System.IO.StreamWriter = Nothing
         Try
-            Dim myinputfile As New System.IO.StreamReader(FileName)
+            myinputfile = New System.IO.StreamReader(FileName)
             ' The output path is built from NNToolNet.pathfile and appfile of the input plus
             ' ".pat". StreamWriter overwrites any existing file at that path.
             Dim mypatfile As String = NNToolNet.pathfile(FileName) & "\" & NNToolNet.appfile(FileName) & ".pat"
-            Dim myoutfile As New System.IO.StreamWriter(mypatfile)
+            myoutfile = New System.IO.StreamWriter(mypatfile)
             ' Every early exit and the Catch leave the result False. Only a complete copy reaches
             ' the True at the end, and only then does the caller's file name change.
             ChangeCsvPat = False
@@ -124,6 +126,8 @@ Partial Public Class MDIParent1
             FileName = mypatfile
             ChangeCsvPat = True
         Catch
+            If myinputfile IsNot Nothing Then myinputfile.Close()
+            If myoutfile IsNot Nothing Then myoutfile.Close()
             MsgBox(All_Labels(245, Language))
         End Try
 
@@ -185,17 +189,19 @@ Partial Public Class MDIParent1
 
     End Sub
     Private Sub AnalyseToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AnalyseToolStripMenuItem.Click, AnalyseToolStripButton.Click
-        ' Any exception from the analysis is discarded without a message. The handlers for
-        ' learning parameters and identifiers do the same.
+        ' Any exception from the analysis is shown, as in the handlers for learning parameters and
+        ' identifiers.
         Try
             model1.Analyse()
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub LernparameterSetzenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LernparameterSetzenToolStripMenuItem.Click, LernParameterToolStripButton.Click
         Try
             model1.LernParameterSetzen()
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub LernvorgangStartenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LernvorgangStartenToolStripMenuItem.Click, StartLernenToolStripButton.Click
@@ -395,7 +401,8 @@ Partial Public Class MDIParent1
     Private Sub KennungenDeaktivierenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles KennungenDeaktivierenToolStripMenuItem.Click, KennungenToolStripButton.Click
         Try
             model1.kennungen()
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -433,7 +440,7 @@ Partial Public Class MDIParent1
         Dim SaveFileDialog1 As New SaveFileDialog
         Try
             ' The suggested name is path\applicationname.dsc from the current model. Cancelling
-            ' the dialog leaves without saving, and any exception while saving is discarded.
+            ' the dialog leaves without saving, and any exception while saving is shown.
             Dim selectname = model1.path & "\" & model1.applicationname & ".dsc"
             SaveFileDialog1.FileName = selectname
             SaveFileDialog1.Filter = "NNTool-Files (*.dsc)|*.dsc|Alle Dateien (*.*)|*.*"
@@ -446,7 +453,8 @@ Partial Public Class MDIParent1
                 Exit Sub
             End If
             model1.NetzSpeichernUnter(selectname)
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click

@@ -171,10 +171,6 @@ Partial Public Class MDIParent1
         Dim OpenFileDialog1 As New OpenFileDialog
         Dim filename As String
         Dim form As Form
-        For Each form In Me.MdiChildren
-            form.Close()
-        Next
-        CCFormCounter = 0
 
         OpenFileDialog1.Filter = "Usermodulefiles (*.mod)|*.mod|Alle Dateien (*.*)|*.*"
         If Language = 4 Then OpenFileDialog1.Filter = "User Module Files (*.mod)|*.mod|All Files (*.*)|*.*"
@@ -312,7 +308,7 @@ Partial Public Class MDIParent1
     ''' </summary>
     Private Sub LoadLastFile(ByVal DscFileName As String)
         Dim form As Form
-        ' Every exception inside is caught and dropped, so a failed load ends without a message.
+        ' Every exception inside is caught and its message shown.
         Try
             If VersionType = "Demo" Then
                 MsgBox(All_Labels(246, Language))
@@ -333,7 +329,8 @@ Partial Public Class MDIParent1
                 MsgBox(All_Labels(159, Language) & DscFileName)
             End If
 
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 

@@ -155,4 +155,16 @@ Public Class ApplicationTests
         Loop
     End Sub
 
+    <Fact>
+    Public Sub OpenUserModule_Cancelled_KeepsTheOpenWindows()
+        StartProgram("Full")
+        model1.PatFile = LinearPat(Path.Combine(TempDir(), "lin.pat"), 30)
+        model1.LoadPatfile()
+        model1.DatenVerlauf(0)
+        Dim dv As DatenVerlaufForm = OpenForm(Of DatenVerlaufForm)()
+        AnswerDialogs(Sub() Menu("UsermoduleÖffnenToolStripMenuItem_Click"))
+        Assert.False(dv.IsDisposed)
+        Assert.Null(OpenForm(Of UserModuleApplicationForm)())
+    End Sub
+
 End Class

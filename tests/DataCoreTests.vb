@@ -121,4 +121,39 @@ Public Class DataCoreTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub DataCourse_ConstantColumn_IsDrawn_ValueEntryTakesTheCurveValue_AxisEntryChecked()
+        StartProgram()
+        model1.PatFile = WritePat(Path.Combine(TempDir(), "c.pat"), "x;c;y", Enumerable.Range(1, 30).Select(Function(i) i & ";5;" & 2 * i))
+        model1.LoadPatfile()
+        model1.DatenVerlauf(2)
+        Dim dv As DatenVerlaufForm = OpenForm(Of DatenVerlaufForm)()
+        dv.PictureBox1.Refresh()
+        Assert.True(CSng(FieldOf(dv, "YO")) > CSng(FieldOf(dv, "YU")))
+        CallPrivate(dv, "picturebox1_MouseUp", {Nothing, New MouseEventArgs(MouseButtons.Left, 1, dv.PictureBox1.Width \ 2, dv.PictureBox1.Height \ 2, 0)})
+        CallPrivate(dv, "WertToolStripMenuItem_Click", {Nothing, EventArgs.Empty})
+        Assert.Equal(5.0, CDbl(dv.TextBox5.Text))
+        dv.TextBox6.Text = ""
+        Assert.Equal({All_Labels(2690, Language)}, AnswerDialogs(Sub() CallPrivate(dv, "Button10_Click", {Nothing, EventArgs.Empty})))
+    End Sub
+
+    <Fact>
+    Public Sub DataCourse_OriginalValuesWithNet_PlotsTheForecast()
+        StartProgram()
+        model1.PatFile = LinearPat(Path.Combine(TempDir(), "lin.pat"), 60)
+        model1.LoadPatfile()
+        model1.StartLernen()
+        model1.DatenVerlauf(4)
+        Dim dv As DatenVerlaufForm = OpenForm(Of DatenVerlaufForm)()
+        dv.PictureBox1.Refresh()
+        CallPrivate(dv, "Button5_Click", {Nothing, EventArgs.Empty})
+        Dim AData(,) As String = Nothing
+        model1.Netz1.CopyPatFileData(AData)
+        Dim outval(1) As String
+        model1.Netz1.NNFunction({"", AData(5, 1), AData(5, 2), AData(5, 3)}, outval)
+        Dim YP(,) As Single = CType(FieldOf(dv, "YP"), Single(,))
+        Assert.Equal(CSng(outval(1)), YP(1, 5), 3)
+        Assert.NotEqual(CSng(AData(5, 4)), YP(1, 5))
+    End Sub
+
 End Class

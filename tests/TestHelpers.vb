@@ -48,7 +48,7 @@ Public Module TestHelpers
     ''' <summary>
     ''' Runs action while a timer answers every modal dialog it opens: a message box is closed and its
     ''' text recorded, an input dialog gets the next answer and is accepted (an answer "a|b" fills
-    ''' the dialog's text boxes in tab order). Returns the texts seen.
+    ''' the dialog's text boxes in tab order), a file dialog gets it as file name. Returns the texts seen.
     ''' </summary>
     Public Function AnswerDialogs(ByVal action As Action, ParamArray answers() As String) As List(Of String)
         Dim seen As New List(Of String)
@@ -59,7 +59,12 @@ Public Module TestHelpers
                                        If Not f.Modal OrElse f.Tag Is "answered" Then Continue For
                                        f.Tag = "answered"
                                        Dim boxes = AllControls(f).OfType(Of TextBox).Where(Function(t) Not t.ReadOnly).OrderBy(Function(t) t.TabIndex).ToList
-                                       If boxes.Count > 0 AndAlso queue.Count > 0 Then
+                                       Dim fileName = AllControls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                       If boxes.Count = 0 AndAlso fileName IsNot Nothing AndAlso queue.Count > 0 Then
+                                           fileName.Text = queue.Dequeue
+                                           seen.Add(f.Text)
+                                           GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.AcceptButton, {EventArgs.Empty})
+                                       ElseIf boxes.Count > 0 AndAlso queue.Count > 0 Then
                                            Dim parts() As String = queue.Dequeue.Split("|"c)
                                            For i As Integer = 0 To Math.Min(parts.Length, boxes.Count) - 1
                                                boxes(i).Text = parts(i)
@@ -101,6 +106,11 @@ Public Module TestHelpers
     ''' <summary>The table that a result window shows.</summary>
     Public Function Table(ByVal f As TabellenForm) As DataTable
         Return CType(f.DataGridView1.DataSource, DataTable)
+    End Function
+
+    ''' <summary>The value of a private field of a window.</summary>
+    Public Function FieldOf(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(target)
     End Function
 
     ''' <summary>Calls a private member of the main window, as its menu handlers do.</summary>

@@ -125,4 +125,41 @@ Public Class TrainingTests
         Assert.Equal(n, DSFormCounter)
     End Sub
 
+    <Fact>
+    Public Sub DynaSim_DelaysOfBothSigns_ShiftTheRows_SimulationFromRow1_AxisEntryChecked()
+        Dim pat As String = LoadLinear()
+        Dim ahead As Integer = model1.Netz1.AddParameter("x1(+2)", 1, 2, "E")
+        model1.Netz1.AddParameter("y(-2)", 4, -2, "E")
+        model1.StartLernen()
+        AnswerDialogs(Sub() model1.DynaSim(pat))
+        Dim f = OpenForm(Of DynaSimForm)()
+        Dim AData(,) As String = Nothing
+        model1.Netz1.CopyPatFileData(AData)
+        Dim sim = Function() CType(FieldOf(f, "ADataSimu"), String(,))
+        For Each i As Integer In {10, 199, 200}
+            Assert.Equal(CDbl(AData(i, ahead)), CDbl(sim()(i, ahead)), 6)
+        Next
+        f.RadioButton2.Checked = True
+        f.ComboBox1.SelectedIndex = 0
+        f.TextBox3.Text = "1" : f.TextBox4.Text = "50" : f.TextBox5.Text = "9"
+        f.Button6.PerformClick()
+        Assert.Equal(9.0, CDbl(sim()(1, ahead)))
+        Dim u, o As Single, t As Integer
+        f.optimum_plotrange(5, 5, u, o, t)
+        Assert.True(o > u)
+        f.TextBox6.Text = "x"
+        Assert.Equal({All_Labels(2988, Language)}, AnswerDialogs(Sub() CallPrivate(f, "Button10_Click", {Nothing, EventArgs.Empty})))
+    End Sub
+
+    <Fact>
+    Public Sub SaveNetAs_FolderMissing_ShowsTheError()
+        LoadLinear()
+        model1.StartLernen()
+        VersionType = "Full"
+        Dim dsc As String = Path.Combine(TempDir(), "missing", "lin.dsc")
+        Dim seen = AnswerDialogs(Sub() CallPrivate(mdi, "NetzSpeichernUnterToolStripMenuItem_Click", {Nothing, EventArgs.Empty}), dsc)
+        Assert.Equal(2, seen.Count)
+        Assert.Contains("missing", seen(1))
+    End Sub
+
 End Class
