@@ -501,8 +501,9 @@ L0:
         Dim help As Double
         Dim delta As Single
 
-        ' Equal values have no span to take a step from (Log10 of 0), so the top is raised by the value itself or by 1.
-        If xo = xu Then xo = xu + Math.Max(Math.Abs(xu), 1)
+        ' Equal values have no span to take a step from (Log10 of 0), so the range is widened on both
+        ' sides by half the value, or by 0.5 around 0, and the curve runs through the middle.
+        If xo = xu Then delta = Math.Max(Math.Abs(xu), 1) / 2 : xu -= delta : xo += delta
         delta = xo - xu
         expo = Math.Floor(Math.Log10(delta))
         help = 10 ^ expo

@@ -467,8 +467,9 @@ ex99:
         Dim dx, max As Double
         Dim h As Single
         Dim i As Integer
-        ' When xu equals xo there is no span (Log10(0)), so the top is raised by the value itself or by 1.
-        If xo = xu Then xo = xu + Math.Max(Math.Abs(xu), 1)
+        ' When xu equals xo there is no span (Log10(0)), so the range is widened on both sides by half
+        ' the value, or by 0.5 around 0, and the curve runs through the middle.
+        If xo = xu Then h = Math.Max(Math.Abs(xu), 1) / 2 : xu -= h : xo += h
         h = xo - xu
         ' Picks a tick step from the decade of the span. With xu 3 and xo 47 the span is 44 and dx
         ' is 10, giving 0 to 50 with 5 ticks. With 12 to 18 dx is 1, giving 12 to 19 with 7 ticks.
