@@ -144,7 +144,7 @@ Partial Public Class MDIParent1
         End If
 
     End Sub
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
+    Private Sub NeueOnlineAnwendungToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NeueOnlineAnwendungToolStripMenuItem.Click
         Dim form As Form
         If VersionType = "Demo" Then
             MsgBox(All_Labels(246, Language))
@@ -198,7 +198,6 @@ Partial Public Class MDIParent1
             MsgBox(All_Labels(246, Language))
             Exit Sub
         End If
-        Dim OpenFileDialog1 As New OpenFileDialog
         Dim form As Form
         For Each form In Me.MdiChildren
             form.Close()
@@ -465,37 +464,33 @@ Partial Public Class MDIParent1
     Private Sub DataReconciliationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataReconciliationToolStripMenuItem.Click
         Dim creform As DataRec_Create_Form
         creform = New DataRec_Create_Form
-        Dim mdiform As DataRec_Create_Form
 
-        mdiform = creform
-        mdiform.MdiParent = mdi
-        mdiform.Icon = mdi.Icon
+        creform.MdiParent = mdi
+        creform.Icon = mdi.Icon
         ' The defaults derive from the model, e.g. path "C:\Models" and name "Pump" give the name
         ' "Pump_PCA" and the file "C:\Models\Pump_PCA.pat".
-        mdiform.TextBox1.Text = model1.applicationname & "_PCA"
-        mdiform.OrigPatFileName = model1.path & "\" & model1.applicationname & "_PCA.pat"
+        creform.TextBox1.Text = model1.applicationname & "_PCA"
+        creform.OrigPatFileName = model1.path & "\" & model1.applicationname & "_PCA.pat"
         ' The form is shown only if the PCA pattern file was created. Otherwise its ErrorMessage
         ' is shown and the form is never displayed.
-        If Not creform.CreatePCAPatfile(mdiform.OrigPatFileName) Then
+        If Not creform.CreatePCAPatfile(creform.OrigPatFileName) Then
             MsgBox(creform.ErrorMessage)
             Exit Sub
         End If
-        mdiform.Show()
-        ' Only the local reference is cleared. The shown form stays open as an MDI child.
-        mdiform = Nothing
+        creform.Show()
 
     End Sub
 
     Private Sub DataReconciliationAnwendungÖffnenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataReconciliationAnwendungÖffnenToolStripMenuItem.Click
-        Dim drafrom As DataRec_Application_Form
+        Dim draform As DataRec_Application_Form
         If VersionType = "Demo" Then
             MsgBox(All_Labels(246, Language))
             Exit Sub
         End If
         ' A new form is created on every call, with no counter check, and the current workspaces
         ' are not closed.
-        drafrom = New DataRec_Application_Form
-        With drafrom
+        draform = New DataRec_Application_Form
+        With draform
             .MdiParent = mdi
             .WindowState = FormWindowState.Maximized
             .Refresh()

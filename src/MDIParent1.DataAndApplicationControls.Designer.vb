@@ -13,7 +13,7 @@ Partial Class MDIParent1
     Friend WithEvents NeueMultinetzanwendungToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MultinetzanwendungÖffnenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NeueOnlineAnwendungToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents OnlineAnwendungÖffnenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents NeuesUsermoduleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UsermoduleÖffnenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -1,7 +1,6 @@
 Partial Public Class MDIParent1
     Inherits System.Windows.Forms.Form
 
-    Private m_ChildFormNumber As Integer = 0
     Private Sub OpenFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles OpenToolStripMenuItem.Click, OpenToolStripButton.Click
         Dim OpenFileDialog1 As New OpenFileDialog
         Dim tmppath As String = DefPath
@@ -346,7 +345,7 @@ Partial Public Class MDIParent1
         UsermoduleÖffnenToolStripMenuItem.Text = All_Labels(229, Language)
         NeueMultinetzanwendungToolStripMenuItem.Text = All_Labels(230, Language)
         MultinetzanwendungÖffnenToolStripMenuItem.Text = All_Labels(231, Language)
-        ToolStripMenuItem1.Text = All_Labels(232, Language)
+        NeueOnlineAnwendungToolStripMenuItem.Text = All_Labels(232, Language)
         OnlineAnwendungÖffnenToolStripMenuItem.Text = All_Labels(233, Language)
         DataReconciliationAnwendungÖffnenToolStripMenuItem.Text = All_Labels(4481, Language)
 

@@ -91,7 +91,7 @@ Partial Class MDIParent1
         Me.NeueMultinetzanwendungToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.MultinetzanwendungÖffnenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator15 = New System.Windows.Forms.ToolStripSeparator
-        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem
+        Me.NeueOnlineAnwendungToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.OnlineAnwendungÖffnenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator20 = New System.Windows.Forms.ToolStripSeparator
         Me.ClosedLoopSimuMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -689,7 +689,7 @@ Partial Class MDIParent1
         '
         'MultiNetzAnwendungenToolStripMenuItem
         '
-        Me.MultiNetzAnwendungenToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NeuesUsermoduleToolStripMenuItem, Me.UsermoduleÖffnenToolStripMenuItem, Me.ToolStripSeparator16, Me.NeueMultinetzanwendungToolStripMenuItem, Me.MultinetzanwendungÖffnenToolStripMenuItem, Me.ToolStripSeparator15, Me.ToolStripMenuItem1, Me.OnlineAnwendungÖffnenToolStripMenuItem, Me.ToolStripSeparator20, Me.ClosedLoopSimuMenuItem, Me.DataReconciliationAnwendungÖffnenToolStripMenuItem})
+        Me.MultiNetzAnwendungenToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NeuesUsermoduleToolStripMenuItem, Me.UsermoduleÖffnenToolStripMenuItem, Me.ToolStripSeparator16, Me.NeueMultinetzanwendungToolStripMenuItem, Me.MultinetzanwendungÖffnenToolStripMenuItem, Me.ToolStripSeparator15, Me.NeueOnlineAnwendungToolStripMenuItem, Me.OnlineAnwendungÖffnenToolStripMenuItem, Me.ToolStripSeparator20, Me.ClosedLoopSimuMenuItem, Me.DataReconciliationAnwendungÖffnenToolStripMenuItem})
         Me.MultiNetzAnwendungenToolStripMenuItem.Name = "MultiNetzAnwendungenToolStripMenuItem"
         Me.MultiNetzAnwendungenToolStripMenuItem.Size = New System.Drawing.Size(193, 24)
         Me.MultiNetzAnwendungenToolStripMenuItem.Text = "Multi-Netz-Anwendungen"
@@ -728,11 +728,11 @@ Partial Class MDIParent1
         Me.ToolStripSeparator15.Name = "ToolStripSeparator15"
         Me.ToolStripSeparator15.Size = New System.Drawing.Size(341, 6)
         '
-        'ToolStripMenuItem1
+        'NeueOnlineAnwendungToolStripMenuItem
         '
-        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
-        Me.ToolStripMenuItem1.Size = New System.Drawing.Size(344, 26)
-        Me.ToolStripMenuItem1.Text = "Neue Online-Anwendung"
+        Me.NeueOnlineAnwendungToolStripMenuItem.Name = "NeueOnlineAnwendungToolStripMenuItem"
+        Me.NeueOnlineAnwendungToolStripMenuItem.Size = New System.Drawing.Size(344, 26)
+        Me.NeueOnlineAnwendungToolStripMenuItem.Text = "Neue Online-Anwendung"
         '
         'OnlineAnwendungÖffnenToolStripMenuItem
         '

@@ -22,9 +22,8 @@ Partial Public Class MDIParent1
     Friend WithEvents DatenFileFilterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
     ''' <summary>
-    ''' helpfilename is Nothing until something assigns it, and so is installverz. Code that reads
-    ''' either one before that assignment gets Nothing, not an empty string.
+    ''' helpfilename is Nothing until SetHelpFile assigns it. Code that reads it before that
+    ''' assignment gets Nothing, not an empty string.
     ''' </summary>
     Private helpfilename As String
-    Private installverz As String
 End Class

@@ -98,7 +98,7 @@ Public Class ApplicationTests
         Dim dsc1 As String = SavedNet(Path.Combine(dir, "net1.dsc"))
         Dim dsc2 As String = SavedNet(Path.Combine(dir, "net2.dsc"), AddressOf DelayedNet)
         File.WriteAllLines(Path.Combine(dir, "both.mna"), {dsc1, dsc2})
-        Menu("ToolStripMenuItem1_Click")
+        Menu("NeueOnlineAnwendungToolStripMenuItem_Click")
         Dim f As OnLineApplicationForm = OpenForm(Of OnLineApplicationForm)()
         f.OLALoad(Path.Combine(dir, "both.mna"))
         Dim input As String = Path.Combine(dir, "in.pat"), output As String = Path.Combine(dir, "out.pat")
