@@ -163,25 +163,25 @@ Partial Public Module NNToolModule
     ''' <summary>Writes path\applicationname_Doku.txt (data file, parameters, learning parameters, errors, influences) and shows it.</summary>
     Public Sub AutoDoku()
         If Not model1.NetzVorhanden() Then Exit Sub
-        Dim n As NNToolNet = model1.Netz1
+        Dim net As NNToolNet = model1.Netz1
         Dim p As New DataTable
         For Each k As Integer In {5124, 5120, 5121, 5122, 5123}
             p.Columns.Add(All_Labels(k, Language))
         Next
-        For j As Integer = 1 To n.NNParamsges
-            p.Rows.Add(n.ParameterNames(j), n.iotyp(j), Sformat(n.NNMin(j), 4), Sformat(n.NNMax(j), 4), -n.delayptr(j))
+        For j As Integer = 1 To net.NNParamsges
+            p.Rows.Add(net.ParameterNames(j), net.iotyp(j), Sformat(net.NNMin(j), 4), Sformat(net.NNMax(j), 4), -net.delayptr(j))
         Next
         Dim sb As New System.Text.StringBuilder
         sb.AppendLine(All_Labels(50, Language) & "  " & Now.ToString)
-        sb.AppendLine(All_Labels(5119, Language) & n.PatFile)
-        sb.AppendLine(All_Labels(5127, Language) & n.NNDatages & " / " & n.NNParamsges)
+        sb.AppendLine(All_Labels(5119, Language) & net.PatFile)
+        sb.AppendLine(All_Labels(5127, Language) & net.NNDatages & " / " & net.NNParamsges)
         sb.AppendLine().AppendLine(TabellenText(p))
         sb.AppendLine(All_Labels(5125, Language))
-        sb.AppendLine(All_Labels(5100, Language) & ": " & n.NNHidden)
-        sb.AppendLine(All_Labels(5101, Language) & ": " & n.NNLernrate)
-        sb.AppendLine(All_Labels(5102, Language) & ": " & n.NNEpochen)
-        sb.AppendLine(All_Labels(5103, Language) & ": " & n.NNTestAnteil)
-        sb.AppendLine(All_Labels(5001, Language) & Sformat(n.LernFehler, 4) & "  " & All_Labels(5002, Language) & Sformat(n.TestFehler, 4))
+        sb.AppendLine(All_Labels(5100, Language) & ": " & net.NNHidden)
+        sb.AppendLine(All_Labels(5101, Language) & ": " & net.NNLernrate)
+        sb.AppendLine(All_Labels(5102, Language) & ": " & net.NNEpochen)
+        sb.AppendLine(All_Labels(5103, Language) & ": " & net.NNTestAnteil)
+        sb.AppendLine(All_Labels(5001, Language) & Sformat(net.LernFehler, 4) & "  " & All_Labels(5002, Language) & Sformat(net.TestFehler, 4))
         sb.AppendLine().AppendLine(All_Labels(47, Language) & " (%)")
         sb.AppendLine(TabellenText(model1.EinflussTabelle()))
         Dim file As String = System.IO.Path.Combine(model1.path, model1.applicationname & "_Doku.txt")
