@@ -59,9 +59,9 @@ Public Module TestHelpers
                                        If Not f.Modal OrElse f.Tag Is "answered" Then Continue For
                                        f.Tag = "answered"
                                        Dim boxes = AllControls(f).OfType(Of TextBox).Where(Function(t) Not t.ReadOnly).OrderBy(Function(t) t.TabIndex).ToList
-                                       Dim fileName = AllControls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                                       If boxes.Count = 0 AndAlso fileName IsNot Nothing AndAlso queue.Count > 0 Then
-                                           fileName.Text = queue.Dequeue
+                                       Dim fileNameBox = AllControls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                       If boxes.Count = 0 AndAlso fileNameBox IsNot Nothing AndAlso queue.Count > 0 Then
+                                           fileNameBox.Text = queue.Dequeue
                                            seen.Add(f.Text)
                                            GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.AcceptButton, {EventArgs.Empty})
                                        ElseIf boxes.Count > 0 AndAlso queue.Count > 0 Then
