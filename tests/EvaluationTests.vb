@@ -30,7 +30,7 @@ Public Class EvaluationTests
 
     <Fact>
     Public Sub ProgValidationset_CountsWindow_AndEmptyNameBringsItToFront()
-        Dim pat As String = TrainLinear()
+        TrainLinear()
         Dim vali As String = LinearPat(Path.Combine(TempDir(), "lin.vali"), 50)
         model1.ProgValidationset(vali)
         Dim f = OpenForm(Of ProgForm)()
