@@ -112,7 +112,7 @@ Public Class TrainingTests
     <Fact>
     Public Sub DynaSim_NetWithEveryInputDelayed_Refused()
         StartProgram()
-        Dim rows = Enumerable.Range(1, 40).Select(Function(i) CStr(i Mod 7) & ";" & CStr(2 * ((i + 4) Mod 7)))
+        Dim rows = Enumerable.Range(1, 40).Select(Function(i) (i Mod 7) & ";" & 2 * ((i + 4) Mod 7))
         model1.PatFile = WritePat(Path.Combine(TempDir(), "uv.pat"), "u;v", rows)
         model1.LoadPatfile()
         model1.TotZeitenSetzen()
