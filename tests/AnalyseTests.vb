@@ -14,23 +14,19 @@ Public Class AnalyseTests
         model1.LoadPatfile()
     End Sub
 
-    Private Shared Function GridTable(ByVal f As TabellenForm) As DataTable
-        Return CType(f.DataGridView1.DataSource, DataTable)
-    End Function
-
     <Fact>
     Public Sub CrossCorrelations_TableOfLags_AndOptimalInputsNamesLag3_CountingWindows()
         StartProgram()
         LoadLeadPat()
         Dim c0 As Integer = CCFormCounter
         AnswerDialogs(Sub() model1.CrossCorrelations(0), "5")
-        Dim t As DataTable = GridTable(OpenForm(Of TabellenForm))
+        Dim t As DataTable = Table(OpenForm(Of TabellenForm))
         Assert.Equal(2 + 6, t.Columns.Count)
         Assert.True(CDbl(t.Rows(0)("3")) > 0.9)
         Assert.True(Math.Abs(CDbl(t.Rows(0)("0"))) < 0.3)
         AnswerDialogs(Sub() model1.CrossCorrelations(2), "10")
         Dim f As TabellenForm = OpenForm(Of TabellenForm)()
-        t = GridTable(f)
+        t = Table(f)
         Assert.Equal({"x1", "y", "3"}, {t.Rows(0)(0), t.Rows(0)(1), t.Rows(0)(2)}.Select(Function(o) o.ToString))
         Assert.Equal("x2", t.Rows(1)(0).ToString)
         Assert.Equal(c0 + 2, CCFormCounter)
@@ -62,7 +58,7 @@ Public Class AnalyseTests
         Assert.Equal("3", Analyseform1.Table1.Rows(0)(4).ToString)
         model1.DatenVerlauf(0)
         Dim dv As DatenVerlaufForm = OpenForm(Of DatenVerlaufForm)()
-        Dim AData(,) As String = CType(GetType(DatenVerlaufForm).GetField("AData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dv), String(,))
+        Dim AData(,) As String = CType(FieldOf(dv, "AData"), String(,))
         Assert.Equal(model1.Netz1.RawData(7, 1), AData(10, 1))
         dv.Dispose() ' not Close: Mono raises Disposed twice for a closed MDI child, and DVFormCounter would drop by 2
 

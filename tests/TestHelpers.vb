@@ -113,7 +113,7 @@ Public Module TestHelpers
         Return target.GetType.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(target)
     End Function
 
-    ''' <summary>Calls a private member of the main window, as its menu handlers do.</summary>
+    ''' <summary>Calls a private member of a window, as its menu handlers and buttons do.</summary>
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal args() As Object) As Object
         Dim m = target.GetType.GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
         Return m.Invoke(target, args)

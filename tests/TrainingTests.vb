@@ -98,8 +98,7 @@ Public Class TrainingTests
         Assert.Contains(All_Labels(2969, Language), seen)
         Dim f = OpenForm(Of DynaSimForm)()
         Assert.Equal(n + 1, DSFormCounter)
-        Dim field = GetType(DynaSimForm).GetField("ADataSimu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Dim y = Function() Enumerable.Range(10, 20).Select(Function(i) CDbl(CType(field.GetValue(f), String(,))(i, 4))).ToArray
+        Dim y = Function() Enumerable.Range(10, 20).Select(Function(i) CDbl(CType(FieldOf(f, "ADataSimu"), String(,))(i, 4))).ToArray
         Dim before = y()
         f.RadioButton2.Checked = True
         f.ComboBox1.SelectedIndex = 0
