@@ -57,7 +57,7 @@ Public Class DynaSimForm
 
     Dim IndependentInput() As Integer   ' indep. inputs (Editierbar);
     Dim IndependentInputCount As Integer
-    Dim countest As Integer
+    Dim PaintCount As Integer
 
     Dim ScaleType As Integer        ' =0: Rohwerte, = 1 : 0-100, = 2 spec. Scale rechte u. linke Y-Achse
     Dim PlotPtr() As Integer        ' pointer to Data Array
@@ -69,7 +69,7 @@ Public Class DynaSimForm
 
     Dim AbTastIntervall As Single
     Private Sub PictureBox1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
-        On Error GoTo ex99
+        On Error GoTo Aufraeumen
 
         Gr = e.Graphics
 
@@ -417,12 +417,12 @@ Public Class DynaSimForm
         End If
 ' Any error while drawing jumps here and skips the rest of the frame. The mouse and scroll flags
 ' are reset after every paint, whether it failed or not.
-ex99:
+Aufraeumen:
         Stift.Dispose() : AxisStift.Dispose() : GridLinePen.Dispose()
         MouseButton = 0
         HScrollBarMoveOption = False
 
-        countest += 1
+        PaintCount += 1
     End Sub
 
     ''' <summary>
