@@ -790,7 +790,7 @@ Aufraeumen:
 
     End Sub
 
-    Private Sub PlotForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub DynaSimForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' Without clearing InfoOption, the next paint would reopen the menu at the old
         ' coordinates.
         ContextMenuStrip1.Close()
