@@ -654,7 +654,7 @@ Aufraeumen:
         Dim datei As New System.IO.StreamReader(PatFile)
         Dim A() As String
         Dim dm, i, j, k As Integer
-        Dim Text As String
+        Dim Zelle As String
         Dim ftest As Double
         Dim ci As System.Globalization.CultureInfo
 
@@ -683,14 +683,14 @@ Aufraeumen:
                 ' File column j - 1 goes to AData column j; column 0 and row 0 stay empty.
                 A = Split(datei.ReadLine, ";")
                 For j = 1 To Netz.spaltenzahl
-                    Text = A(j - 1)
-                    If IsNumeric(Text) Then
+                    Zelle = A(j - 1)
+                    If IsNumeric(Zelle) Then
                         ' The number is parsed with the file's decimal separator and stored with
                         ' the current culture's ToString, for the later IsNumeric and CSng calls.
-                        ftest = Double.Parse(Text, ci)
+                        ftest = Double.Parse(Zelle, ci)
                         AData(i, j) = ftest.ToString
                     Else
-                        AData(i, j) = Text
+                        AData(i, j) = Zelle
                     End If
                 Next j
             Next i
