@@ -655,7 +655,6 @@ Aufraeumen:
         Dim A() As String
         Dim dm, i, j, k As Integer
         Dim Zelle As String
-        Dim ftest As Double
         Dim ci As System.Globalization.CultureInfo
 
         Try
@@ -687,8 +686,7 @@ Aufraeumen:
                     If IsNumeric(Zelle) Then
                         ' The number is parsed with the file's decimal separator and stored with
                         ' the current culture's ToString, for the later IsNumeric and CSng calls.
-                        ftest = Double.Parse(Zelle, ci)
-                        AData(i, j) = ftest.ToString
+                        AData(i, j) = Double.Parse(Zelle, ci).ToString
                     Else
                         AData(i, j) = Zelle
                     End If
