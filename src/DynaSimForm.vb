@@ -741,7 +741,7 @@ Aufraeumen:
     ''' before row 1 fall back to row 1, targets past the last row to the last row.
     ''' </summary>
     Public Sub SetDelays()
-        Dim str, r, s As String
+        Dim r As String
         Dim i, j, k, DM As Integer
         Dim fDM As Single
         Dim ADataTemp(,) As String
@@ -759,8 +759,7 @@ Aufraeumen:
         ReDim ADataTemp(DataCount, Netz.spaltenzahl)
         For i = 1 To DataCount
             For j = 1 To Netz.spaltenzahl
-                str = AData(i, j)
-                ADataTemp(i, j) = str
+                ADataTemp(i, j) = AData(i, j)
             Next j
         Next i
 
