@@ -743,18 +743,16 @@ Aufraeumen:
     Public Sub SetDelays()
         Dim r As String
         Dim i, j, k, DM As Integer
-        Dim fDM As Single
         Dim ADataTemp(,) As String
 
         Dim Netz As NNToolNet = model1.Netz1     'Netz als Netz vom Typ der Klasse der ModulKlasse zuweisen
 
         DM = 0
-        fDM = 0
         For i = 1 To Netz.NNParamsges
             DM += Math.Abs(Netz.delayptr(i))
         Next
         ' Without any delay there is no remapping, and AData keeps the file's column layout.
-        If DM = 0 And fDM = 0 Then Exit Sub
+        If DM = 0 Then Exit Sub
 
         ReDim ADataTemp(DataCount, Netz.spaltenzahl)
         For i = 1 To DataCount
