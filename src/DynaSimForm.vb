@@ -1253,7 +1253,6 @@ Aufraeumen:
                 k = Netz.OutputParentIndex(i)
                 ADataSimu(j, k) = OutputData(i)
             Next i
-            k = j + TotalDelay
             For l = 1 To Netz.OutputCount
                 k = Netz.OutputParentIndex(l)
                 outputptr = Netz.spaltenptr(k)
