@@ -1396,12 +1396,12 @@ Aufraeumen:
             k = Netz.InputParentIndex(l)         'Index 
             If Netz.spaltenptr(k) = m And k <> j Then
                 n = Netz.delayptr(k)          'Delay
-                Dim l3, l4 As Integer
-                l3 = SimVon - n
-                l4 = SimBis - n
-                If l3 < 1 Then l3 = 1
-                If l4 > DataCount Then l4 = DataCount
-                For i = l3 To l4
+                Dim KopieVon, KopieBis As Integer
+                KopieVon = SimVon - n
+                KopieBis = SimBis - n
+                If KopieVon < 1 Then KopieVon = 1
+                If KopieBis > DataCount Then KopieBis = DataCount
+                For i = KopieVon To KopieBis
                     ' Delayed copies of the edited column follow the SetDelays mapping. Input k at
                     ' row i equals the undelayed input at row i + n, so the changed values show up
                     ' in the lagged inputs too.
