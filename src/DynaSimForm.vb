@@ -57,7 +57,7 @@ Public Class DynaSimForm
 
     Dim IndependentInput() As Integer   ' indep. inputs (Editierbar);
     Dim IndependentInputCount As Integer
-    Dim countest As Integer
+    Dim PaintCount As Integer
 
     Dim ScaleType As Integer        ' =0: Rohwerte, = 1 : 0-100, = 2 spec. Scale rechte u. linke Y-Achse
     Dim PlotPtr() As Integer        ' pointer to Data Array
@@ -69,7 +69,7 @@ Public Class DynaSimForm
 
     Dim AbTastIntervall As Single
     Private Sub PictureBox1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
-        On Error GoTo ex99
+        On Error GoTo Aufraeumen
 
         Gr = e.Graphics
 
@@ -417,12 +417,12 @@ Public Class DynaSimForm
         End If
 ' Any error while drawing jumps here and skips the rest of the frame. The mouse and scroll flags
 ' are reset after every paint, whether it failed or not.
-ex99:
+Aufraeumen:
         Stift.Dispose() : AxisStift.Dispose() : GridLinePen.Dispose()
         MouseButton = 0
         HScrollBarMoveOption = False
 
-        countest += 1
+        PaintCount += 1
     End Sub
 
     ''' <summary>
@@ -654,8 +654,7 @@ ex99:
         Dim datei As New System.IO.StreamReader(PatFile)
         Dim A() As String
         Dim dm, i, j, k As Integer
-        Dim Text As String
-        Dim ftest As Double
+        Dim Zelle As String
         Dim ci As System.Globalization.CultureInfo
 
         Try
@@ -683,14 +682,13 @@ ex99:
                 ' File column j - 1 goes to AData column j; column 0 and row 0 stay empty.
                 A = Split(datei.ReadLine, ";")
                 For j = 1 To Netz.spaltenzahl
-                    Text = A(j - 1)
-                    If IsNumeric(Text) Then
+                    Zelle = A(j - 1)
+                    If IsNumeric(Zelle) Then
                         ' The number is parsed with the file's decimal separator and stored with
                         ' the current culture's ToString, for the later IsNumeric and CSng calls.
-                        ftest = Double.Parse(Text, ci)
-                        AData(i, j) = ftest.ToString
+                        AData(i, j) = Double.Parse(Zelle, ci).ToString
                     Else
-                        AData(i, j) = Text
+                        AData(i, j) = Zelle
                     End If
                 Next j
             Next i
@@ -743,26 +741,23 @@ ex99:
     ''' before row 1 fall back to row 1, targets past the last row to the last row.
     ''' </summary>
     Public Sub SetDelays()
-        Dim str, r, s As String
+        Dim r As String
         Dim i, j, k, DM As Integer
-        Dim fDM As Single
         Dim ADataTemp(,) As String
 
         Dim Netz As NNToolNet = model1.Netz1     'Netz als Netz vom Typ der Klasse der ModulKlasse zuweisen
 
         DM = 0
-        fDM = 0
         For i = 1 To Netz.NNParamsges
             DM += Math.Abs(Netz.delayptr(i))
         Next
         ' Without any delay there is no remapping, and AData keeps the file's column layout.
-        If DM = 0 And fDM = 0 Then Exit Sub
+        If DM = 0 Then Exit Sub
 
         ReDim ADataTemp(DataCount, Netz.spaltenzahl)
         For i = 1 To DataCount
             For j = 1 To Netz.spaltenzahl
-                str = AData(i, j)
-                ADataTemp(i, j) = str
+                ADataTemp(i, j) = AData(i, j)
             Next j
         Next i
 
@@ -790,7 +785,7 @@ ex99:
 
     End Sub
 
-    Private Sub PlotForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub DynaSimForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' Without clearing InfoOption, the next paint would reopen the menu at the old
         ' coordinates.
         ContextMenuStrip1.Close()
@@ -1258,7 +1253,6 @@ ex99:
                 k = Netz.OutputParentIndex(i)
                 ADataSimu(j, k) = OutputData(i)
             Next i
-            k = j + TotalDelay
             For l = 1 To Netz.OutputCount
                 k = Netz.OutputParentIndex(l)
                 outputptr = Netz.spaltenptr(k)
@@ -1402,12 +1396,12 @@ ex99:
             k = Netz.InputParentIndex(l)         'Index 
             If Netz.spaltenptr(k) = m And k <> j Then
                 n = Netz.delayptr(k)          'Delay
-                Dim l3, l4 As Integer
-                l3 = SimVon - n
-                l4 = SimBis - n
-                If l3 < 1 Then l3 = 1
-                If l4 > DataCount Then l4 = DataCount
-                For i = l3 To l4
+                Dim KopieVon, KopieBis As Integer
+                KopieVon = SimVon - n
+                KopieBis = SimBis - n
+                If KopieVon < 1 Then KopieVon = 1
+                If KopieBis > DataCount Then KopieBis = DataCount
+                For i = KopieVon To KopieBis
                     ' Delayed copies of the edited column follow the SetDelays mapping. Input k at
                     ' row i equals the undelayed input at row i + n, so the changed values show up
                     ' in the lagged inputs too.
