@@ -60,7 +60,7 @@ Public Class DatenVerlaufForm
     Private iXNextO As Integer
     Private DataSetNextIndex As Integer
     Private DataSetNextCurve As Integer
-    Private DataSetNextValue As Single
+    Private DataSetNextDistance As Single
     Private X0Zoom As Single
     Private Y0Zoom As Single
     Private X1Zoom As Single
@@ -83,7 +83,7 @@ Public Class DatenVerlaufForm
     Private AutoReg As Integer
     Private IndependentInput() As Integer
     Private IndependentInputCount As Integer
-    Private countest As Integer
+    Private PaintCount As Integer
     ''' <summary>
     ''' 0 raw values, 1 percent of NNMin..NNMax, 2 separate left and right axes.
     ''' </summary>
@@ -411,7 +411,7 @@ Public Class DatenVerlaufForm
             DataSetNextIndex = iXNextU
             If Math.Abs(MouseX - iXNextO) < Math.Abs(MouseX - iXNextU) Then DataSetNextIndex = iXNextO
             If DataSetNextIndex > DataCount Then DataSetNextIndex = DataCount 'wegen NaN 
-            DataSetNextValue = 1.0E+30
+            DataSetNextDistance = 1.0E+30
             For I As Integer = 1 To iLinesCount
                 Dim ycurve As Single = YP(I, DataSetNextIndex)
                 If ScaleType = 2 Then
@@ -421,11 +421,11 @@ Public Class DatenVerlaufForm
                         ycurve = YRATrafo(ycurve)
                     End If
                 End If
-                ' After the loop DataSetNextValue holds the smallest vertical distance found,
+                ' After the loop DataSetNextDistance holds the smallest vertical distance found,
                 ' measured in data units or pixels depending on ScaleType.
-                If Math.Abs(ycurve - MouseY) < DataSetNextValue Then
+                If Math.Abs(ycurve - MouseY) < DataSetNextDistance Then
                     DataSetNextCurve = I
-                    DataSetNextValue = Math.Abs(ycurve - MouseY)
+                    DataSetNextDistance = Math.Abs(ycurve - MouseY)
                 End If
             Next
 
@@ -460,7 +460,7 @@ L0:
         blackPen.Dispose() : BluePen.Dispose() : GreenPen.Dispose()
         MouseButton = 0
         HScrollBarMoveOption = False
-        countest += 1
+        PaintCount += 1
     End Sub
     ''' <summary>
     ''' Data-to-pixel mapping. Example: LRand 70, Xhelp 808, XU 1, XO 101 map X = 51 to 474. Xhelp
@@ -716,7 +716,7 @@ L0:
         End With
     End Sub
 
-    Private Sub DynaSimForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DatenVerlaufForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
 
     ''' <summary>
