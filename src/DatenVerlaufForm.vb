@@ -207,11 +207,11 @@ Public Class DatenVerlaufForm
 
             ' The scrollbar maps the sample range onto 0..1000. Example: 5000 samples showing
             ' 1001..2000 give Value 200 and LargeChange 200.
-            HScrollBar1.Value = CType(CDbl(1000 * (von - 1) / iPointsCount), Integer)
+            HScrollBar1.Value = CType(1000 * (von - 1) / iPointsCount, Integer)
             ' LargeChange is left alone while the user drags the scrollbar, so the thumb keeps its
             ' size. The flag is cleared again at the end of Paint.
             If HScrollBarMoveOption = False Then
-                HScrollBar1.LargeChange = CType(CDbl(1000 * (bis + 1 - von) / iPointsCount), Integer)
+                HScrollBar1.LargeChange = CType(1000 * (bis + 1 - von) / iPointsCount, Integer)
             End If
         End If
 
@@ -833,8 +833,8 @@ L0:
     Private Sub HScrollBar1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBar1.Scroll
         ' Inverse of the mapping in Paint. Example: 5000 samples and Value 200 give a first sample
         ' of 1001.
-        X0Zoom = CDbl(HScrollBar1.Value * iPointsCount) / 1000 + 1
-        X1Zoom = CDbl(HScrollBar1.LargeChange * iPointsCount) / 1000 + X0Zoom - 1
+        X0Zoom = HScrollBar1.Value * iPointsCount / 1000 + 1
+        X1Zoom = HScrollBar1.LargeChange * iPointsCount / 1000 + X0Zoom - 1
         HScrollBarMoveOption = True
         ContextMenuStrip1.Close()
         InfoOption = False
@@ -929,9 +929,9 @@ L0:
             If bis > iPointsCount Then bis = iPointsCount
             XO = bis
 
-            HScrollBar1.Value = CType(CDbl(1000 * (von - 1) / iPointsCount), Integer)
+            HScrollBar1.Value = CType(1000 * (von - 1) / iPointsCount, Integer)
             If HScrollBarMoveOption = False Then
-                HScrollBar1.LargeChange = CType(CDbl(1000 * (bis + 1 - von) / iPointsCount), Integer)
+                HScrollBar1.LargeChange = CType(1000 * (bis + 1 - von) / iPointsCount, Integer)
             End If
         End If
 
