@@ -679,7 +679,7 @@ L0:
     Public Sub SetDelays()
         'Delays runterrechnen 
         Dim ADelay(,) As String
-        Dim t, help As String
+        Dim help As String
         Dim I, J, IndexTime, nsumdelay As Integer
         Dim sumdeltime As Single
         With model1.Netz1
@@ -694,8 +694,7 @@ L0:
             ReDim ADelay(0 To DataCount, 0 To .spaltenzahl)
             For I = 1 To DataCount
                 For J = 1 To .spaltenzahl
-                    t = AData(I, J)
-                    ADelay(I, J) = t
+                    ADelay(I, J) = AData(I, J)
                 Next J
             Next I
             'Generiere Array mit Verzögerungszeiten 
@@ -1146,7 +1145,7 @@ L0:
         Dim I, J, K, Index As Integer
         Dim netin(), outval() As String
         Dim maxdelay, col As Integer
-        Dim index1, index2, DT As Integer
+        Dim index2, DT As Integer
         With model1.Netz1
             'Determine maximum of delay times 
             maxdelay = 0
@@ -1170,7 +1169,6 @@ L0:
                     ADataSimu(I, Index) = outval(J)
                 Next J
                 'write data to related input columns 
-                index1 = I + maxdelay
                 For J = 1 To .OutputCount
                     Index = .get_OutputParentIndex(J)
                     col = .spaltenptr(Index)
