@@ -60,7 +60,7 @@ Public Class DatenVerlaufForm
     Private iXNextO As Integer
     Private DataSetNextIndex As Integer
     Private DataSetNextCurve As Integer
-    Private DataSetNextValue As Single
+    Private DataSetNextDistance As Single
     Private X0Zoom As Single
     Private Y0Zoom As Single
     Private X1Zoom As Single
@@ -83,7 +83,7 @@ Public Class DatenVerlaufForm
     Private AutoReg As Integer
     Private IndependentInput() As Integer
     Private IndependentInputCount As Integer
-    Private countest As Integer
+    Private PaintCount As Integer
     ''' <summary>
     ''' 0 raw values, 1 percent of NNMin..NNMax, 2 separate left and right axes.
     ''' </summary>
@@ -207,11 +207,11 @@ Public Class DatenVerlaufForm
 
             ' The scrollbar maps the sample range onto 0..1000. Example: 5000 samples showing
             ' 1001..2000 give Value 200 and LargeChange 200.
-            HScrollBar1.Value = CType(CDbl(1000 * (von - 1) / iPointsCount), Integer)
+            HScrollBar1.Value = CType(1000 * (von - 1) / iPointsCount, Integer)
             ' LargeChange is left alone while the user drags the scrollbar, so the thumb keeps its
             ' size. The flag is cleared again at the end of Paint.
             If HScrollBarMoveOption = False Then
-                HScrollBar1.LargeChange = CType(CDbl(1000 * (bis + 1 - von) / iPointsCount), Integer)
+                HScrollBar1.LargeChange = CType(1000 * (bis + 1 - von) / iPointsCount, Integer)
             End If
         End If
 
@@ -411,7 +411,7 @@ Public Class DatenVerlaufForm
             DataSetNextIndex = iXNextU
             If Math.Abs(MouseX - iXNextO) < Math.Abs(MouseX - iXNextU) Then DataSetNextIndex = iXNextO
             If DataSetNextIndex > DataCount Then DataSetNextIndex = DataCount 'wegen NaN 
-            DataSetNextValue = 1.0E+30
+            DataSetNextDistance = 1.0E+30
             For I As Integer = 1 To iLinesCount
                 Dim ycurve As Single = YP(I, DataSetNextIndex)
                 If ScaleType = 2 Then
@@ -421,11 +421,11 @@ Public Class DatenVerlaufForm
                         ycurve = YRATrafo(ycurve)
                     End If
                 End If
-                ' After the loop DataSetNextValue holds the smallest vertical distance found,
+                ' After the loop DataSetNextDistance holds the smallest vertical distance found,
                 ' measured in data units or pixels depending on ScaleType.
-                If Math.Abs(ycurve - MouseY) < DataSetNextValue Then
+                If Math.Abs(ycurve - MouseY) < DataSetNextDistance Then
                     DataSetNextCurve = I
-                    DataSetNextValue = Math.Abs(ycurve - MouseY)
+                    DataSetNextDistance = Math.Abs(ycurve - MouseY)
                 End If
             Next
 
@@ -460,7 +460,7 @@ L0:
         blackPen.Dispose() : BluePen.Dispose() : GreenPen.Dispose()
         MouseButton = 0
         HScrollBarMoveOption = False
-        countest += 1
+        PaintCount += 1
     End Sub
     ''' <summary>
     ''' Data-to-pixel mapping. Example: LRand 70, Xhelp 808, XU 1, XO 101 map X = 51 to 474. Xhelp
@@ -679,7 +679,7 @@ L0:
     Public Sub SetDelays()
         'Delays runterrechnen 
         Dim ADelay(,) As String
-        Dim t, help As String
+        Dim help As String
         Dim I, J, IndexTime, nsumdelay As Integer
         Dim sumdeltime As Single
         With model1.Netz1
@@ -694,8 +694,7 @@ L0:
             ReDim ADelay(0 To DataCount, 0 To .spaltenzahl)
             For I = 1 To DataCount
                 For J = 1 To .spaltenzahl
-                    t = AData(I, J)
-                    ADelay(I, J) = t
+                    ADelay(I, J) = AData(I, J)
                 Next J
             Next I
             'Generiere Array mit Verzögerungszeiten 
@@ -716,7 +715,7 @@ L0:
         End With
     End Sub
 
-    Private Sub DynaSimForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DatenVerlaufForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
 
     ''' <summary>
@@ -833,8 +832,8 @@ L0:
     Private Sub HScrollBar1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBar1.Scroll
         ' Inverse of the mapping in Paint. Example: 5000 samples and Value 200 give a first sample
         ' of 1001.
-        X0Zoom = CDbl(HScrollBar1.Value * iPointsCount) / 1000 + 1
-        X1Zoom = CDbl(HScrollBar1.LargeChange * iPointsCount) / 1000 + X0Zoom - 1
+        X0Zoom = HScrollBar1.Value * iPointsCount / 1000 + 1
+        X1Zoom = HScrollBar1.LargeChange * iPointsCount / 1000 + X0Zoom - 1
         HScrollBarMoveOption = True
         ContextMenuStrip1.Close()
         InfoOption = False
@@ -929,9 +928,9 @@ L0:
             If bis > iPointsCount Then bis = iPointsCount
             XO = bis
 
-            HScrollBar1.Value = CType(CDbl(1000 * (von - 1) / iPointsCount), Integer)
+            HScrollBar1.Value = CType(1000 * (von - 1) / iPointsCount, Integer)
             If HScrollBarMoveOption = False Then
-                HScrollBar1.LargeChange = CType(CDbl(1000 * (bis + 1 - von) / iPointsCount), Integer)
+                HScrollBar1.LargeChange = CType(1000 * (bis + 1 - von) / iPointsCount, Integer)
             End If
         End If
 
@@ -1146,7 +1145,7 @@ L0:
         Dim I, J, K, Index As Integer
         Dim netin(), outval() As String
         Dim maxdelay, col As Integer
-        Dim index1, index2, DT As Integer
+        Dim index2, DT As Integer
         With model1.Netz1
             'Determine maximum of delay times 
             maxdelay = 0
@@ -1170,7 +1169,6 @@ L0:
                     ADataSimu(I, Index) = outval(J)
                 Next J
                 'write data to related input columns 
-                index1 = I + maxdelay
                 For J = 1 To .OutputCount
                     Index = .get_OutputParentIndex(J)
                     col = .spaltenptr(Index)
