@@ -721,7 +721,7 @@ L0:
     ''' <summary>
     ''' Closes the menu and info text, because their positions no longer match the resized chart.
     ''' </summary>
-    Private Sub PlotForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub DatenVerlaufForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         'Refresh plot when form size is changed 
         ContextMenuStrip1.Close()
         InfoOption = False
@@ -1125,12 +1125,12 @@ L0:
             ReDim netin(0 To .InputCount), outval(0 To .OutputCount)
             For I = Anfang To Ende
                 For J = 1 To .InputCount
-                    Index = .get_InputParentIndex(J)
+                    Index = .InputParentIndex(J)
                     netin(J) = ADataSimu(I, Index)
                 Next J
                 .NNFunction(netin, outval)
                 For J = 1 To .OutputCount
-                    Index = .get_OutputParentIndex(J)
+                    Index = .OutputParentIndex(J)
                     ADataSimu(I, Index) = outval(J)
                 Next J
             Next I
@@ -1160,20 +1160,20 @@ L0:
             ReDim netin(0 To .InputCount), outval(0 To .OutputCount)
             For I = Anfang To Ende
                 For J = 1 To .InputCount
-                    Index = .get_InputParentIndex(J)
+                    Index = .InputParentIndex(J)
                     netin(J) = ADataSimu(I, Index)
                 Next J
                 .NNFunction(netin, outval)
                 For J = 1 To .OutputCount
-                    Index = .get_OutputParentIndex(J)
+                    Index = .OutputParentIndex(J)
                     ADataSimu(I, Index) = outval(J)
                 Next J
                 'write data to related input columns 
                 For J = 1 To .OutputCount
-                    Index = .get_OutputParentIndex(J)
+                    Index = .OutputParentIndex(J)
                     col = .spaltenptr(Index)
                     For K = 1 To .InputCount
-                        index2 = .get_InputParentIndex(K)
+                        index2 = .InputParentIndex(K)
                         If .spaltenptr(index2) = col Then
                             DT = .delayptr(index2)
                             'Zelle index - delay_time, Index neu setzen 
@@ -1198,10 +1198,10 @@ L0:
         AutoReg = 0
         With model1.Netz1
             For J As Integer = 1 To .OutputCount
-                Dim colout As Integer = .get_OutputParentIndex(J)
+                Dim colout As Integer = .OutputParentIndex(J)
                 Dim col As Integer = .spaltenptr(colout)
                 For K As Integer = 1 To .InputCount
-                    Dim colin As Integer = .get_InputParentIndex(K)
+                    Dim colin As Integer = .InputParentIndex(K)
                     If .spaltenptr(colin) = col Then
                         AutoReg = 1
                     End If
@@ -1298,7 +1298,7 @@ L0:
         With model1.Netz1
             col = .spaltenptr(IndexValue)
             For K = 1 To .InputCount
-                index = .get_InputParentIndex(K)
+                index = .InputParentIndex(K)
                 If .spaltenptr(index) = col And index <> IndexValue Then
                     DT = .delayptr(index)
                     index1 = Anfang - DT

@@ -513,7 +513,7 @@ Aufraeumen:
             AusgabeStatus(i) = 0
             ' Preselected curves have no cluster number, no delay, type other than "K" and a set
             ' maximum.
-            If Netz.NNClnum(i) = 0 And Netz.delayptr(i) = 0 And Netz(i) <> "K" And Netz.NNMax(i) > -1E+30 Then CheckedListBox1.SetItemChecked(i - 1, True)
+            If Netz.NNClnum(i) = 0 And Netz.delayptr(i) = 0 And Netz.iotyp(i) <> "K" And Netz.NNMax(i) > -1E+30 Then CheckedListBox1.SetItemChecked(i - 1, True)
         Next i
 
         IndependentInputCount = 0
@@ -576,7 +576,7 @@ Aufraeumen:
                 If CheckedListBox1.CheckedIndices(i) = j - 1 Then
                     ' CheckedListBox index j - 1 belongs to parameter j. Checked entries that fail
                     ' these rules are unchecked again below.
-                    If Netz.NNClnum(j) = 0 And Netz(j) <> "K" And Netz.NNMax(j) > -1E+30 Then AusgabeStatus(j) = 1
+                    If Netz.NNClnum(j) = 0 And Netz.iotyp(j) <> "K" And Netz.NNMax(j) > -1E+30 Then AusgabeStatus(j) = 1
                 End If
             Next
         Next j
@@ -599,7 +599,7 @@ Aufraeumen:
 
             For j = 1 To Netz.NNParamsges
                 AusgabeStatus(j) = 0
-                If Netz.NNClnum(j) = 0 And Netz.delayptr(j) = 0 And Netz(j) <> "K" And Netz.NNMax(j) > -1E+30 Then
+                If Netz.NNClnum(j) = 0 And Netz.delayptr(j) = 0 And Netz.iotyp(j) <> "K" And Netz.NNMax(j) > -1E+30 Then
                     AusgabeStatus(j) = 1
                     iLinesCount += 1
                     CheckedListBox1.SetItemChecked(j - 1, True)
@@ -706,7 +706,7 @@ Aufraeumen:
             Dim Netz As NNToolNet = model1.Netz1     'Netz als Netz vom Typ der Klasse der ModulKlasse zuweisen
             dm = 0
             For j = 1 To Netz.NNParamsges
-                If Netz.NNClnum(j) = 0 And Netz(j) <> "K" And Netz.NNMax(j) > -1E+30 Then
+                If Netz.NNClnum(j) = 0 And Netz.iotyp(j) <> "K" And Netz.NNMax(j) > -1E+30 Then
                     For i = 1 To DataCount
                         ' Empty cells of usable parameters are filled with NNMin and counted for
                         ' the message.

@@ -45,21 +45,6 @@ Public Class NNToolNet
     Public W1(,) As Double   ' (hidden, input), input 0 is the bias
     Public W2(,) As Double   ' (output, hidden), hidden 0 is the bias
 
-    ''' <summary>The type of parameter i: DynaSimForm reads it as Netz(i).</summary>
-    Default Public ReadOnly Property Item(ByVal i As Integer) As String
-        Get
-            Return iotyp(i)
-        End Get
-    End Property
-
-    Public Function get_InputParentIndex(ByVal i As Integer) As Integer
-        Return InputParentIndex(i)
-    End Function
-
-    Public Function get_OutputParentIndex(ByVal i As Integer) As Integer
-        Return OutputParentIndex(i)
-    End Function
-
 #Region "File names"
     ''' <summary>The folder of f, without a trailing separator.</summary>
     Public Shared Function pathfile(ByVal f As String) As String
